@@ -13,7 +13,9 @@ Public Class Form1
     ''' timeGetTime supplies the millisecond timestamps that fTimeCount subtracts to get the
     ''' interval between two taps.
     ''' </summary>
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Private Function timeGetTime() As Long
+        Return Win32.WinMM.timeGetTime()
+    End Function
     Private Declare Function GetTickCount Lib "kernel32" () As Long
 
     ''' <summary>
@@ -160,15 +162,15 @@ Public Class Form1
     ''' Win32 INI access; GetPrivateProfileInt returns nDefault when the key or the file is
     ''' missing.
     ''' </summary>
-    <System.Runtime.InteropServices.DllImport("KERNEL32.DLL", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
     Public Shared Function GetPrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As System.Text.StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        Return Win32.Kernel32.GetPrivateProfileString(lpAppName, lpKeyName, lpDefault, lpReturnedString, nSize, lpFileName)
     End Function
-    <System.Runtime.InteropServices.DllImport("KERNEL32.DLL")> _
     Public Shared Function WritePrivateProfileString(ByVal lpAppName As String, _
     ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+        Return Win32.Kernel32.WritePrivateProfileString(lpAppName, lpKeyName, lpString, lpFileName)
     End Function
-    <System.Runtime.InteropServices.DllImport("KERNEL32.DLL", CharSet:=System.Runtime.InteropServices.CharSet.Auto)> _
     Public Shared Function GetPrivateProfileInt(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
+        Return Win32.Kernel32.GetPrivateProfileInt(lpAppName, lpKeyName, nDefault, lpFileName)
     End Function
     ''' <summary>
     ''' Integer keys are stored into String fields by implicit conversion, so Year=1985 gives
