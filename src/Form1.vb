@@ -393,7 +393,7 @@ Public Class Form1
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim SiteUrl As String
         SiteUrl = "http://www.tempo-db.example/"
-        System.Diagnostics.Process.Start(SiteUrl)
+        Win32.Shell32.ShellExecute(SiteUrl)
     End Sub
 
     ''' <summary>
@@ -722,7 +722,7 @@ Public Class Form1
         ' Process.Start opens whatever the shell links to the string, so values without an
         ' http or https prefix are ignored.
         If Not (ref.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Or ref.StartsWith("https://", StringComparison.OrdinalIgnoreCase)) Then Exit Sub
-        System.Diagnostics.Process.Start(ref)
+        Win32.Shell32.ShellExecute(ref)
 
     End Sub
 
@@ -1154,7 +1154,7 @@ Public Class Form1
         ref = "http://images.google.co.jp/images?hl=ja&q=" + TxtStatusArtist.Text + "+" + CmbArtistAlbum1.Text
 
         If ref Is Nothing Then Exit Sub
-        System.Diagnostics.Process.Start(ref)
+        Win32.Shell32.ShellExecute(ref)
 
     End Sub
 
@@ -1172,7 +1172,7 @@ Public Class Form1
         ref = "http://www2.kget.jp/result/index.aspx?c=0&a=" + TxtStatusArtist.Text + "&t=&b=&x=0&y=0"
 
         If ref Is Nothing Then Exit Sub
-        System.Diagnostics.Process.Start(ref)
+        Win32.Shell32.ShellExecute(ref)
 
     End Sub
 
@@ -1193,7 +1193,7 @@ Public Class Form1
         ref = "http://www.youtube.com/results?search_query=" + SearchArtist
 
         If ref Is Nothing Then Exit Sub
-        System.Diagnostics.Process.Start(ref)
+        Win32.Shell32.ShellExecute(ref)
 
     End Sub
 
@@ -1205,7 +1205,7 @@ Public Class Form1
         If Dir(MyPath & "ArtistPicture", vbDirectory) = "" Then
             MkDir(MyPath & "ArtistPicture")
         End If
-        System.Diagnostics.Process.Start(MyPath & "ArtistPicture")
+        Win32.Shell32.ShellExecute(MyPath & "ArtistPicture")
 
 
     End Sub

@@ -1,6 +1,7 @@
-' Stand-in for the Windows DLL functions Form1 calls (winmm.dll timeGetTime and the kernel32.dll
-' INI-file functions), which do not exist on this machine. Managed code with their Win32 behaviour:
-' real INI files on disk and a millisecond clock.
+' Stand-in for the Windows DLL functions Form1 calls (winmm.dll timeGetTime, the kernel32.dll
+' INI-file functions and shell32.dll ShellExecute), which do not exist on this machine. Managed code
+' with their Win32 behaviour: real INI files on disk, a millisecond clock and xdg-open.
+Imports System.Diagnostics
 Imports System.IO
 Imports System.Text
 
@@ -97,4 +98,16 @@ Public NotInheritable Class Kernel32
     Private Shared Function LocalPath(ByVal fileName As String) As String
         Return fileName.Replace("\"c, Path.DirectorySeparatorChar)
     End Function
+End Class
+
+''' <summary>
+''' ShellExecute with the "open" verb, which Process.Start(url or folder) calls on Windows: hands
+''' the URL or folder to xdg-open on PATH. Mono 6.8's own Process.Start never starts xdg-open
+''' for a URL or folder, so Form1's links call this instead.
+''' </summary>
+Public NotInheritable Class Shell32
+    Public Shared Sub ShellExecute(ByVal lpFile As String)
+        Dim info As New ProcessStartInfo("xdg-open", """" & lpFile & """") With {.UseShellExecute = False}
+        Process.Start(info).Dispose()
+    End Sub
 End Class
