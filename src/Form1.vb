@@ -719,7 +719,7 @@ Public Class Form1
         Dim ref As String = StrArtistAlbumLink(Int)
 
         If ref Is Nothing Then Exit Sub
-        ' Process.Start opens whatever the shell links to the string, so values without an
+        ' ShellExecute opens whatever the shell links to the string, so values without an
         ' http or https prefix are ignored.
         If Not (ref.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Or ref.StartsWith("https://", StringComparison.OrdinalIgnoreCase)) Then Exit Sub
         Win32.Shell32.ShellExecute(ref)

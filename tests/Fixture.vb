@@ -104,8 +104,11 @@ Public MustInherit Class FormTest
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
-    Protected Shared Function Member(ByVal form As Form1, ByVal name As String) As Object
-        Return GetType(Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+    ''' <summary>
+    ''' The field of Form1 whose name fits the Like pattern; a Static local is "$STATIC$method$...$name".
+    ''' </summary>
+    Protected Shared Function Field(ByVal pattern As String) As FieldInfo
+        Return GetType(Form1).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(f) f.Name Like pattern)
     End Function
 
     Protected Shared Sub CallMethod(ByVal form As Form1, ByVal name As String)

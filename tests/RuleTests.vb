@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' The rules the jobs rest on: the submission page bucket, the tap tempo arithmetic, SET's guard
@@ -8,13 +7,6 @@ Imports System.Reflection
 Public Class RuleTests
     Inherits FormTest
 
-    ''' <summary>
-    ''' The field of Form1 whose name fits the Like pattern; a Static local is "$STATIC$method$...$name".
-    ''' </summary>
-    Private Shared Function Field(ByVal pattern As String) As FieldInfo
-        Return GetType(Form1).GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(f) f.Name Like pattern)
-    End Function
-
     <Test>
     Public Sub CheckTextAscBucketsByTheFirstCharacter()
         Dim f As New Form1
@@ -22,7 +14,7 @@ Public Class RuleTests
         For Each artist As String In {"beatles", "ａｂｂａ", "2PM", "あいみょん", "ガガ", "ヴィヴィ", "漢字"}
             Field("StriTunesArtistName").SetValue(f, artist)
             CallMethod(f, "CheckTextAsc")
-            buckets.Add(Member(f, "rc"))
+            buckets.Add(Field("rc").GetValue(f))
         Next
         f.Dispose()
         Assert.That(buckets, [Is].EqualTo({"b", "a", "9", "a01", "b02", "b10", "c01"}))
@@ -37,7 +29,7 @@ Public Class RuleTests
             Field("$STATIC$fTimeCount$*$a").SetValue(f, Win32.WinMM.timeGetTime() - interval)
             CallMethod(f, "fTimeCount")
         Next
-        Assert.That(Member(f, "TxtTimeCount"), [Is].EqualTo("120"))
+        Assert.That(Field("TxtTimeCount").GetValue(f), [Is].EqualTo("120"))
         f.Dispose()
     End Sub
 

@@ -1,7 +1,6 @@
 ' Stand-in for the Windows DLL functions Form1 calls (winmm.dll timeGetTime, the kernel32.dll
 ' INI-file functions and shell32.dll ShellExecute), which do not exist on this machine. Managed code
 ' with their Win32 behaviour: real INI files on disk, a millisecond clock and xdg-open.
-Imports System.Diagnostics
 Imports System.IO
 Imports System.Text
 
