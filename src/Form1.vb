@@ -950,6 +950,8 @@ Public Class Form1
             Dim numA As Integer
 
             '繰り返し「Items.RemoveAt(0)」でリストを初期化する
+            ' The flag is 1 while the list is emptied, so the selection handler skips the removals.
+            WebArtWorkFlag = 1
             numA = CmbArtistAlbum1.Items.Count
             If numA = 0 Then
             Else

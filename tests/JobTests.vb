@@ -72,7 +72,8 @@ Public Class JobTests
 
     <Test>
     Public Sub BackAndNextShowTheOtherTracks()
-        Library(Track("A1", "First", "X", 100), Track("B2", "Second", "Y", 110), Track("C3", "Third", "Z", 120))
+        ' Tempo 0 lists the first track's covers and selects one before the next track empties the list.
+        Library(Track("Norah Jones", "First", "Feels Like Home", 0), Track("B2", "Second", "Y", 0), Track("C3", "Third", "Z", 120))
         Profile()
         Dim f As Form1 = Open()
         f.Button2.PerformClick()
