@@ -267,10 +267,10 @@ Public Class Form1
 
                 dURL = "http://www.tempo-db.example/ipod/forwebsearch_copy.php"
 
-                ' The artist name goes into the query string as it is, without URL encoding.
+                ' The artist name is URL-encoded because it goes into the query string.
                 ie = CreateObject("InternetExplorer.application")
                 ie.Visible = False
-                ie.Navigate2(dURL + "?S_Test_ArtistName=" + StriTunesArtistName)
+                ie.Navigate2(dURL + "?S_Test_ArtistName=" + System.Web.HttpUtility.UrlEncode(StriTunesArtistName))
 
                 ' DoEvents keeps the window responding while the page loads, so other UI
                 ' events can run during this wait.
@@ -1144,7 +1144,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Artist and selected title are added to the image search query without URL encoding.
+    ''' Artist and selected title are URL-encoded into the image search query.
     ''' </summary>
     Private Sub LinkGoogle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkGoogle.Click
         Dim Int As Integer
@@ -1153,7 +1153,7 @@ Public Class Form1
             Exit Sub
         End If
         Dim ref As String
-        ref = "http://images.google.co.jp/images?hl=ja&q=" + TxtStatusArtist.Text + "+" + CmbArtistAlbum1.Text
+        ref = "http://images.google.co.jp/images?hl=ja&q=" + System.Web.HttpUtility.UrlEncode(TxtStatusArtist.Text) + "+" + System.Web.HttpUtility.UrlEncode(CmbArtistAlbum1.Text)
 
         If ref Is Nothing Then Exit Sub
         Win32.Shell32.ShellExecute(ref)
@@ -1161,7 +1161,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Opens the lyrics search for the artist, whose name is added without encoding.
+    ''' Opens the lyrics search for the artist, whose name is URL-encoded into the query.
     ''' </summary>
     Private Sub LinkLyrics_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLyrics.Click
 
@@ -1171,7 +1171,7 @@ Public Class Form1
             Exit Sub
         End If
         Dim ref As String
-        ref = "http://www2.kget.jp/result/index.aspx?c=0&a=" + TxtStatusArtist.Text + "&t=&b=&x=0&y=0"
+        ref = "http://www2.kget.jp/result/index.aspx?c=0&a=" + System.Web.HttpUtility.UrlEncode(TxtStatusArtist.Text) + "&t=&b=&x=0&y=0"
 
         If ref Is Nothing Then Exit Sub
         Win32.Shell32.ShellExecute(ref)

@@ -130,9 +130,10 @@ Public Class JobTests
             If opened.Split(ControlChars.Lf).Length > 5 Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.That(opened, Does.Contain("images?hl=ja&q=Norah Jones+Ｆｅｅｌｓ　Ｌｉｋｅ　Ｈｏｍｅ"))
+        ' The artist and "Ｆｅｅｌｓ　Ｌｉｋｅ　Ｈｏｍｅ" go into the query URL-encoded.
+        Assert.That(opened, Does.Contain("images?hl=ja&q=Norah+Jones+%ef%bc%a6%ef%bd%85%ef%bd%85%ef%bd%8c%ef%bd%93%e3%80%80%ef%bc%ac%ef%bd%89%ef%bd%8b%ef%bd%85%e3%80%80%ef%bc%a8%ef%bd%8f%ef%bd%8d%ef%bd%85"))
         Assert.That(opened, Does.Contain("search_query=Norah+Jones"))
-        Assert.That(opened, Does.Contain("&a=Norah Jones&"))
+        Assert.That(opened, Does.Contain("&a=Norah+Jones&"))
         Assert.That(opened, Does.Contain("/dp/B0000TB0J4"))
         Assert.That(opened, Does.Contain("ArtistPicture"))
     End Sub
