@@ -603,10 +603,11 @@ Public Class Form1
 
         Dim rcArtist As Object
 
-        ' Asc reads only the first character, as its code in the system ANSI code page, and an
-        ' empty artist name makes it raise an error. Upper-casing first makes "beatles" give
+        ' Asc reads only the first character, as its code in the system ANSI code page; an empty
+        ' artist name keeps 0 and falls into c01. Upper-casing first makes "beatles" give
         ' Asc("B") = 66, which selects "b".
-        rcArtist = Asc(StriTunesArtistName.ToUpper)
+        rcArtist = 0
+        If StriTunesArtistName <> "" Then rcArtist = Asc(StriTunesArtistName.ToUpper)
 
         If rcArtist >= 97 And rcArtist <= 122 Then
             rc = "半角小文字英数"
