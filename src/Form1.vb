@@ -869,6 +869,9 @@ Public Class Form1
             End If
 
             If Not SaveArtsitPic(i) = "" Then
+                ' The images shown so far are disposed once the new ones are in, which frees
+                ' them and their files.
+                Dim OldImages() As Image = {PictImage1.Image, PictImage2.Image, PictImage3.Image, PictImage4.Image, PictImage5.Image}
 
                 ' MaxItem bounds the last real slot, and thumbnails past it show nodata.gif.
                 ' With MaxItem 2 and i 1, the second branch runs: slots 1 and 2, then three
@@ -904,6 +907,9 @@ Public Class Form1
                     PictImage4.Image = Image.FromFile(MyPath & "ArtistPicture" & "\" & SaveArtsitPic(i + 3))
                     PictImage5.Image = Image.FromFile(MyPath & "ArtistPicture" & "\" & SaveArtsitPic(i + 4))
                 End If
+                For Each OldImage As Image In OldImages
+                    If OldImage IsNot Nothing Then OldImage.Dispose()
+                Next
             End If
         End If
     End Sub
