@@ -177,12 +177,11 @@ Public Class Form1
     ''' "1985" and a missing key gives "0"; the two text keys default to an empty string.
     ''' </summary>
     Private Sub ReadIni()
-        Dim hailog As System.Text.StringBuilder
-        Dim blnReadHailog As Integer
-        hailog = New System.Text.StringBuilder
+        Dim IniValue As System.Text.StringBuilder
+        IniValue = New System.Text.StringBuilder
         ' nSize is passed as this capacity, so GetPrivateProfileString cuts longer values to
         ' fit the 256-character buffer.
-        hailog.Capacity = 256
+        IniValue.Capacity = 256
         myLeft = GetPrivateProfileInt("Person", "Text", 0, iniFileName)
         StrPostMain = GetPrivateProfileInt("Person", "PostMain", 0, iniFileName)
         StrPostSub = GetPrivateProfileInt("Person", "PostSub", 0, iniFileName)
@@ -194,10 +193,10 @@ Public Class Form1
 
         ' The same buffer serves both reads; each call overwrites it before ToString copies
         ' the text out.
-        blnReadHailog = GetPrivateProfileString("Person", "MyName", "", hailog, hailog.Capacity, iniFileName)
-        StrMyName = hailog.ToString
-        blnReadHailog = GetPrivateProfileString("Person", "sex", "", hailog, hailog.Capacity, iniFileName)
-        StrMaleFemale = hailog.ToString
+        GetPrivateProfileString("Person", "MyName", "", IniValue, IniValue.Capacity, iniFileName)
+        StrMyName = IniValue.ToString
+        GetPrivateProfileString("Person", "sex", "", IniValue, IniValue.Capacity, iniFileName)
+        StrMaleFemale = IniValue.ToString
 
     End Sub
     ''' <summary>
