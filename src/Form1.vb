@@ -261,7 +261,7 @@ Public Class Form1
                 Dim dURL As String
 
                 Dim ChkArtistName As Object
-                Dim TrData As Object
+                Dim Tables As Object
 
 
                 dURL = "http://www.tempo-db.example/ipod/forwebsearch_copy.php"
@@ -277,11 +277,11 @@ Public Class Form1
                     Application.DoEvents()
                 Loop
 
-                TrData = ie.Document.getElementsByTagName("table")
+                Tables = ie.Document.getElementsByTagName("table")
                 ' The row count comes from the first cell of the second table, while the rows
                 ' are read from the first table; when the page has no table, KEnd keeps its
                 ' previous value.
-                If TrData.length > 0 Then KEnd = TrData(1).rows(0).cells(0).innerText
+                If Tables.length > 0 Then KEnd = Tables(1).rows(0).cells(0).innerText
 
 
                 If KEnd > KMax Then
@@ -291,8 +291,8 @@ Public Class Form1
                 ' Starts at row 1, so the first row of the table is never read as data.
                 For K = 1 To KEnd
 
-                    WebBpmArray(K, 0) = TrData(0).rows(K).cells(0).innerText
-                    ChkArtistName = TrData(0).rows(K).cells(1).innerText
+                    WebBpmArray(K, 0) = Tables(0).rows(K).cells(0).innerText
+                    ChkArtistName = Tables(0).rows(K).cells(1).innerText
 
                     ' Comparing the ToUpper forms makes the artist match case-insensitive.
                     If StriTunesArtistName.ToUpper = ChkArtistName.ToUpper Then
@@ -302,18 +302,18 @@ Public Class Form1
                         ' overwrites an earlier one.
                         For M = 1 To 4
 
-                            WebBpmArray(K, M) = TrData(0).rows(K).cells(M).innerText
+                            WebBpmArray(K, M) = Tables(0).rows(K).cells(M).innerText
                             Dim ChkTrName As String = WebBpmArray(K, M)
                             ' The Nothing check keeps ToUpper from being called on a cell with
                             ' no text.
                             If ChkTrName Is Nothing Then
                             ElseIf StriTunesTrName.ToUpper = ChkTrName.ToUpper Then
 
-                                Dim txtBpm As Integer
+                                Dim FoundBpm As Integer
                                 ' Implicit conversion from the cell text; text that is not
                                 ' numeric raises a conversion error.
-                                txtBpm = TrData(0).rows(K).cells(4).innerText
-                                SndObj.CurrentTrack.BPM = txtBpm
+                                FoundBpm = Tables(0).rows(K).cells(4).innerText
+                                SndObj.CurrentTrack.BPM = FoundBpm
                             End If
 
                         Next M
