@@ -416,13 +416,13 @@ Public Class Form1
 
     '//経過時間をカウントして表示(四捨五入する事）
     Private Sub fTimeCount()
-        ' Static a keeps the opening tap's timestamp between calls, and 0 means no interval is
-        ' open, so taps pair up: one tap opens an interval and the next tap closes it.
-        Static a As Long
+        ' Static OpenTapTime keeps the opening tap's timestamp between calls, and 0 means no
+        ' interval is open, so taps pair up: one tap opens an interval and the next tap closes it.
+        Static OpenTapTime As Long
 
         '//測定開始の設定
-        If a = 0 Then
-            a = timeGetTime()
+        If OpenTapTime = 0 Then
+            OpenTapTime = timeGetTime()
 
             '//測定処理
         Else
@@ -431,13 +431,13 @@ Public Class Form1
             ' slot 0, filled only in the first round, never counts. Example: 120, 120, 125 and
             ' 133.3 average to 124.58, which rounds to 125.
             If BpmId = 4 Then
-                Bpm(4) = 60 / ((timeGetTime - a) / 1000)
+                Bpm(4) = 60 / ((timeGetTime - OpenTapTime) / 1000)
                 AvBpm = (Bpm(1) + Bpm(2) + Bpm(3) + Bpm(4)) / 4
                 BpmId = 0
             Else
                 ' The tempo is 60 divided by the seconds between the two taps; 500 ms gives 60
                 ' / 0.5 = 120.
-                Bpm(BpmId) = 60 / ((timeGetTime - a) / 1000)
+                Bpm(BpmId) = 60 / ((timeGetTime - OpenTapTime) / 1000)
                 ' Readings below 60 become 60 and readings above 150 become 120; 300 ms gives
                 ' 200, which is stored as 120.
                 If (Bpm(BpmId) < 60) Then
@@ -466,7 +466,7 @@ Public Class Form1
             BpmId = BpmId + 1
             ' Closing the interval here means the next tap opens a new one instead of
             ' measuring from this tap.
-            a = 0
+            OpenTapTime = 0
         End If
 
 

@@ -26,7 +26,7 @@ Public Class RuleTests
         ' Slot 0 (not counted), then 30 -> 60, 240 -> 120, 300 -> 120 and an unclamped 181.8:
         ' (60 + 120 + 120 + 181.8) / 4 = 120.45, which rounds to 120.
         For Each interval As Integer In {1000, 2000, 250, 200, 330}
-            Field("$STATIC$fTimeCount$*$a").SetValue(f, Win32.WinMM.timeGetTime() - interval)
+            Field("$STATIC$fTimeCount$*$OpenTapTime").SetValue(f, Win32.WinMM.timeGetTime() - interval)
             CallMethod(f, "fTimeCount")
         Next
         Assert.That(Field("TxtTimeCount").GetValue(f), [Is].EqualTo("120"))
