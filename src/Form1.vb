@@ -371,9 +371,6 @@ Public Class Form1
         KMax = 10000
         BtnChangeArtistTxt(StriTunesArtistName)
 
-        Dim BaseDir As String
-        BaseDir = AppDomain.CurrentDomain.BaseDirectory
-
     End Sub
 
     ''' <summary>
@@ -542,8 +539,6 @@ Public Class Form1
         Loop
 
         Dim v As String = My.Application.Info.Version.ToString
-        Dim doc As mshtml.HTMLDocument
-        doc = ie.Document()  'ieがInternetExplorer の場合
 
         ' Each value is written into the first element with that name, so the page must
         ' contain every named field.
