@@ -706,12 +706,12 @@ Public Class Form1
     ''' Opens the detail page of the selected search result through the shell.
     ''' </summary>
     Private Sub OpenAmazonLink()
-        Dim Int As Integer
-        Int = CmbArtistAlbum1.SelectedIndex
-        If Int < 0 Then
+        Dim Index As Integer
+        Index = CmbArtistAlbum1.SelectedIndex
+        If Index < 0 Then
             Exit Sub
         End If
-        Dim ref As String = StrArtistAlbumLink(Int)
+        Dim ref As String = StrArtistAlbumLink(Index)
 
         If ref Is Nothing Then Exit Sub
         ' ShellExecute opens whatever the shell links to the string, so values without an
@@ -734,21 +734,21 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The small boxes show the slots after the selected one; clicking box n selects slot B + n
-    ''' − 1, and the selection handler then shows it as the main cover. With MaxItem 3 and B 1,
-    ''' this box selects 2.
+    ''' The small boxes show the slots after the selected one; clicking box n selects slot
+    ''' Index + n − 1, and the selection handler then shows it as the main cover. With MaxItem 3
+    ''' and Index 1, this box selects 2.
     ''' </summary>
     Private Sub PictImage2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictImage2.Click
 
         If WebArtWorkFlag = 0 Then
 
-            Dim B As Integer
-            B = CmbArtistAlbum1.SelectedIndex
-            If B = -1 Then
+            Dim Index As Integer
+            Index = CmbArtistAlbum1.SelectedIndex
+            If Index = -1 Then
                 Exit Sub
             End If
-            If Not SaveArtsitPic(B) = "" Then
-                If MaxItem >= 1 + B Then
+            If Not SaveArtsitPic(Index) = "" Then
+                If MaxItem >= 1 + Index Then
                     CmbArtistAlbum1.SelectedIndex = CmbArtistAlbum1.SelectedIndex + 1
                 End If
             End If
@@ -763,13 +763,13 @@ Public Class Form1
 
         If WebArtWorkFlag = 0 Then
 
-            Dim B As Integer
-            B = CmbArtistAlbum1.SelectedIndex
-            If B = -1 Then
+            Dim Index As Integer
+            Index = CmbArtistAlbum1.SelectedIndex
+            If Index = -1 Then
                 Exit Sub
             End If
-            If Not SaveArtsitPic(B) = "" Then
-                If MaxItem >= 2 + B Then
+            If Not SaveArtsitPic(Index) = "" Then
+                If MaxItem >= 2 + Index Then
                     CmbArtistAlbum1.SelectedIndex = CmbArtistAlbum1.SelectedIndex + 2
                 End If
             End If
@@ -784,13 +784,13 @@ Public Class Form1
 
         If WebArtWorkFlag = 0 Then
 
-            Dim B As Integer
-            B = CmbArtistAlbum1.SelectedIndex
-            If B = -1 Then
+            Dim Index As Integer
+            Index = CmbArtistAlbum1.SelectedIndex
+            If Index = -1 Then
                 Exit Sub
             End If
-            If Not SaveArtsitPic(B) = "" Then
-                If MaxItem >= 3 + B Then
+            If Not SaveArtsitPic(Index) = "" Then
+                If MaxItem >= 3 + Index Then
                     CmbArtistAlbum1.SelectedIndex = CmbArtistAlbum1.SelectedIndex + 3
                 End If
             End If
@@ -806,13 +806,13 @@ Public Class Form1
 
         If WebArtWorkFlag = 0 Then
 
-            Dim B As Integer
-            B = CmbArtistAlbum1.SelectedIndex
-            If B = -1 Then
+            Dim Index As Integer
+            Index = CmbArtistAlbum1.SelectedIndex
+            If Index = -1 Then
                 Exit Sub
             End If
-            If Not SaveArtsitPic(B) = "" Then
-                If MaxItem >= 4 + B Then
+            If Not SaveArtsitPic(Index) = "" Then
+                If MaxItem >= 4 + Index Then
                     CmbArtistAlbum1.SelectedIndex = CmbArtistAlbum1.SelectedIndex + 4
                 End If
             End If
@@ -1148,9 +1148,9 @@ Public Class Form1
     ''' Artist and selected title are URL-encoded into the image search query.
     ''' </summary>
     Private Sub LinkGoogle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkGoogle.Click
-        Dim Int As Integer
-        Int = CmbArtistAlbum1.SelectedIndex
-        If Int < 0 Then
+        Dim Index As Integer
+        Index = CmbArtistAlbum1.SelectedIndex
+        If Index < 0 Then
             Exit Sub
         End If
         Dim ref As String
@@ -1166,9 +1166,9 @@ Public Class Form1
     ''' </summary>
     Private Sub LinkLyrics_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLyrics.Click
 
-        Dim Int As Integer
-        Int = CmbArtistAlbum1.SelectedIndex
-        If Int < 0 Then
+        Dim Index As Integer
+        Index = CmbArtistAlbum1.SelectedIndex
+        If Index < 0 Then
             Exit Sub
         End If
         Dim ref As String
@@ -1185,9 +1185,9 @@ Public Class Form1
     ''' </summary>
     Private Sub LinkYoutube_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkYoutube.Click
 
-        Dim Int As Integer
-        Int = CmbArtistAlbum1.SelectedIndex
-        If Int < 0 Then
+        Dim Index As Integer
+        Index = CmbArtistAlbum1.SelectedIndex
+        If Index < 0 Then
             Exit Sub
         End If
         Dim SearchArtist As String = TxtStatusArtist.Text
