@@ -824,10 +824,7 @@ Public Class Form1
     ''' makes sure the placeholder images exist.
     ''' </summary>
     Private Sub CmbArtistAlbum1_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbArtistAlbum1.SelectedIndexChanged
-        Dim Ref As String
-        Ref = "http://www.tempo-db.example/ipod/2008/operation/nodata.gif"
-
-        Dim NoImage As String
+        Dim NoDataRef As String
         Dim NoImageRef As String
         Dim WC As System.Net.WebClient = New System.Net.WebClient
 
@@ -845,8 +842,8 @@ Public Class Form1
             WC.DownloadFile(NoImageRef, MyPath & "ArtistPicture" & "\noimage.JPG")
         End If
         If System.IO.File.Exists(MyPath & "ArtistPicture" & "\nodata.gif") = False Then
-            NoImage = "http://www.tempo-db.example/ipod/2008/operation/nodata.gif"
-            WC.DownloadFile(NoImage, MyPath & "ArtistPicture" & "\nodata.gif")
+            NoDataRef = "http://www.tempo-db.example/ipod/2008/operation/nodata.gif"
+            WC.DownloadFile(NoDataRef, MyPath & "ArtistPicture" & "\nodata.gif")
 
         End If
         Dim i As Integer
