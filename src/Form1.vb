@@ -937,8 +937,6 @@ Public Class Form1
             Me.Invoke(d, New Object() {StriTunesArtistName})
 
         Else
-            Dim WC As System.Net.WebClient = New System.Net.WebClient
-            Dim coll As Specialized.NameValueCollection = New Specialized.NameValueCollection
             Dim xmlDoc As Xml.XmlDocument = New Xml.XmlDocument
 
             Dim c As Object
@@ -993,27 +991,10 @@ Public Class Form1
                 RefURL = "http://webservices.amazon.co.jp/onca/xml?Service=AWSECommerceService&SubscriptionId=YOUR_SUBSCRIPTION_ID&AssociateTag=YOUR_ASSOCIATE_TAG&Operation=ItemSearch&ResponseGroup=Small,Images,ItemAttributes&Keywords=" + SearchArtist + "+" + SearchAlbum + "+" + SearchTitle + "&SearchIndex=Music&ItemPage=1&ContentType=text/xml"
             End If
 
-            Dim node1 As System.Xml.XmlNodeList
-            Dim node2 As System.Xml.XmlNodeList
-            Dim node3 As System.Xml.XmlNodeList
-            Dim node4 As System.Xml.XmlNodeList
-
-            '要素
-            Dim LargeImageCount As System.Int32
-            Dim TitleCount As System.Int32
-            Dim DetailPageURLCount As System.Int32
             xmlDoc.XmlResolver = Nothing
             xmlDoc.Load(RefURL)
-            node1 = xmlDoc.GetElementsByTagName("Item")
-            node2 = xmlDoc.GetElementsByTagName("LargeImage")
-            node3 = xmlDoc.GetElementsByTagName("Title")
-            node4 = xmlDoc.GetElementsByTagName("DetailPageURL")
 
-            LargeImageCount = node2.Count()
-            TitleCount = node3.Count()
-            DetailPageURLCount = node4.Count()
-
-            Dim WC2 As System.Net.WebClient = New System.Net.WebClient
+            Dim WC As System.Net.WebClient = New System.Net.WebClient
 
             Dim intCntTitle As Integer
             intCntTitle = 0
@@ -1101,7 +1082,7 @@ Public Class Form1
                         If StrArtistAlbumPic(c) = "noimage.JPG" Then
                         Else
 
-                            WC2.DownloadFile(StrArtistAlbumPic(c), MyPath & "ArtistPicture" & "\" & SaveArtsitPic(c))
+                            WC.DownloadFile(StrArtistAlbumPic(c), MyPath & "ArtistPicture" & "\" & SaveArtsitPic(c))
                         End If
                     End If
                 End If
