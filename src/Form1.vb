@@ -943,16 +943,16 @@ Public Class Form1
             Dim XmlHttp As Object
             XmlHttp = CreateObject("MSXML2.XMLHTTP.4.0")
 
-            Dim numA As Integer
+            Dim numItems As Integer
 
             '繰り返し「Items.RemoveAt(0)」でリストを初期化する
             ' The flag is 1 while the list is emptied, so the selection handler skips the removals.
             WebArtWorkFlag = 1
-            numA = CmbArtistAlbum1.Items.Count
-            If numA = 0 Then
+            numItems = CmbArtistAlbum1.Items.Count
+            If numItems = 0 Then
             Else
                 ' Removing index 0 once for each original item empties the list.
-                For c = 0 To numA - 1
+                For c = 0 To numItems - 1
                     CmbArtistAlbum1.Items.RemoveAt(0)
                 Next
 
@@ -1103,15 +1103,14 @@ Public Class Form1
             ' Every slot whose title appears within the album name is selected in turn, so the
             ' last match wins.
             For c = 0 To MaxItem
-                Dim A, B, C2 As String
-                A = StrArtistAlbumTitle(c).ToUpper
-                B = TxtStatusAlbum.Text.ToUpper
+                Dim Title, Album, WideAlbum As String
+                Title = StrArtistAlbumTitle(c).ToUpper
+                Album = TxtStatusAlbum.Text.ToUpper
 
-                ' B is already upper case; the conversion to full width matches the stored
-                ' titles.
-                C2 = StrConv(B.ToUpper, VbStrConv.Wide)
+                ' The conversion to full width matches the stored titles.
+                WideAlbum = StrConv(Album, VbStrConv.Wide)
 
-                If C2.Contains(A) Then
+                If WideAlbum.Contains(Title) Then
                     CmbArtistAlbum1.SelectedIndex = c
                 ElseIf c = MaxItem Then
                 End If
