@@ -336,10 +336,9 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-        ' The string literals are converted implicitly to the numeric fields.
-        AvBpm = "0"
-        CheckId = "0"
-        BpmId = "0"
+        AvBpm = 0
+        CheckId = 0
+        BpmId = 0
         Dim iniFileString As String
 
         'ini File Name
@@ -402,11 +401,11 @@ Public Class Form1
             TxtNowBPM.Text = TxtTimeCount
             lngStartTime = timeGetTime()
             fTimeCount()
-            CheckId = "1"
+            CheckId = 1
         Else
             lngStartTime = timeGetTime()
             fTimeCount()
-            CheckId = "1"
+            CheckId = 1
         End If
 
     End Sub
